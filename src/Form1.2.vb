@@ -229,7 +229,7 @@ Partial Public Class Form1
         Label1.Text = Format(Chirps, "00") & resHand.GetTranslatedString("ChirpsInterference")
     End Sub
 
-    Private Sub DoGetValue2(ByRef value As Integer)
+    Private Sub GetValue(ByRef value As Integer)
         Dim StringReceived As String = ""
         Dim i As Integer
         Dim Temp As String = ""
@@ -238,7 +238,7 @@ Partial Public Class Form1
         For i = 1 To Len(Temp)
             ' Hex gives no leading zero, so a byte of 0x05 appears as "5".
             StringReceived = StringReceived & Hex(Asc(Mid(Temp, i, 1))) & " "
-            If Len(StringReceived) > 42 Then
+            If Len(StringReceived) - InStrRev(StringReceived, vbLf) > 42 Then
                 StringReceived = StringReceived & vbCrLf
             End If
         Next i
@@ -249,6 +249,7 @@ Partial Public Class Form1
         End If
 
         value = -1 ' init the value to the fact that nothing was received
+        Call parse_frames(Temp, value)
 
         If StringReceived <> "" Then
             ' When Update_Received_Messages is off, the received bytes are dropped without being
