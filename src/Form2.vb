@@ -108,7 +108,8 @@ Public Class Form2
         ' The read loops end after 250 ms without a new character.
         SerialPort1.ReadTimeout = 250
 
-        SerialPort1.ReceivedBytesThreshold = 10
+        ' ReceivedBytesThreshold stays at its default: it only paces the DataReceived event, which
+        ' nothing here handles (Timer1 polls), and Mono's SerialPort throws on setting it.
 
         SerialPort1.Open()
 
@@ -236,7 +237,9 @@ L0:
             If CAL_TEST Then
                 ' Serial_buffer must hold at least BytesToRead bytes. The GoTo skips ReadExisting
                 ' so these bytes are not overwritten.
-                Serial_buffer_count = SerialPort1.Read(Serial_buffer, 0, SerialPort1.BytesToRead)
+                ' With nothing waiting no Read is made: Mono's Read waits ReadTimeout for a byte
+                ' even when asked for none, where .NET returns 0 at once.
+                Serial_buffer_count = If(SerialPort1.BytesToRead > 0, SerialPort1.Read(Serial_buffer, 0, SerialPort1.BytesToRead), 0)
 
                 For i = 0 To Serial_buffer_count - 1
                     strRx = strRx & Chr(CInt(Serial_buffer(i)))

@@ -28,6 +28,7 @@ Module MeshMonitor
     Private input As Stream
     Private log As TextWriter
     Private ReadOnly gate As New Object
+    Private ReadOnly queue As New Concurrent.BlockingCollection(Of String)
 
     Sub Main(args() As String)
         read_network(args(0))
@@ -36,9 +37,14 @@ Module MeshMonitor
         output = Console.OpenStandardOutput()
         Dim reporter As New Threading.Thread(AddressOf report_loop) With {.IsBackground = True}
         reporter.Start()
+        Dim writer As New Threading.Thread(AddressOf write_loop) With {.IsBackground = True}
+        writer.Start()
         Try
             Do
-                command(next_byte())
+                Dim op As Byte = next_byte()
+                SyncLock gate
+                    command(op)
+                End SyncLock
             Loop
         Catch ex As EndOfStreamException
         End Try
@@ -233,6 +239,7 @@ Module MeshMonitor
     Private Sub report_loop()
         Do
             Threading.Thread.Sleep(interval * 1000)
+            If queue.Count > 0 Then Continue Do
             SyncLock gate
                 send("M", monitor_data())
                 For Each n In nodes.Where(Function(x) Not x.Silent)
@@ -279,7 +286,7 @@ Module MeshMonitor
     End Function
 
     ' "#" + letter + data in hex + "*" + CRC-16 (polynomial 0x8005, from 0, most significant bit
-    ' first) of the letter and data bytes, then CR LF.
+    ' first) of the letter and data bytes, then CR LF. Frames wait in a queue for the writer.
     Private Sub send(letter As String, data() As Byte)
         Dim all() As Byte = {CByte(Asc(letter))}.Concat(data).ToArray()
         Dim sum As Integer = 0
@@ -290,12 +297,18 @@ Module MeshMonitor
                 If feedback Then sum = sum Xor &H8005
             Next
         Next
-        Dim frame As String = "#" & letter & String.Concat(data.Select(Function(b) b.ToString("X2"))) & "*" & sum.ToString("X4") & vbCrLf
-        SyncLock gate
+        queue.Add("#" & letter & String.Concat(data.Select(Function(b) b.ToString("X2"))) & "*" & sum.ToString("X4") & vbCrLf)
+    End Sub
+
+    ' At most two frames a second, as the monitor's radio paces them: no 500 ms poll of the
+    ' program then finds more than its 101-byte receive buffer holds.
+    Private Sub write_loop()
+        For Each frame In queue.GetConsumingEnumerable()
             Dim bytes() As Byte = Text.Encoding.ASCII.GetBytes(frame)
             output.Write(bytes, 0, bytes.Length)
             output.Flush()
-        End SyncLock
+            Threading.Thread.Sleep(500)
+        Next
     End Sub
 
 End Module
