@@ -233,13 +233,14 @@ L0:
         Dim strRx As String = ""
 
         Try
+            ' With nothing waiting nothing is read: Mono's Read and ReadExisting wait ReadTimeout
+            ' for a byte even when none is asked for, where .NET returns at once.
+            If SerialPort1.BytesToRead = 0 Then GoTo L0
 
             If CAL_TEST Then
                 ' Serial_buffer must hold at least BytesToRead bytes. The GoTo skips ReadExisting
                 ' so these bytes are not overwritten.
-                ' With nothing waiting no Read is made: Mono's Read waits ReadTimeout for a byte
-                ' even when asked for none, where .NET returns 0 at once.
-                Serial_buffer_count = If(SerialPort1.BytesToRead > 0, SerialPort1.Read(Serial_buffer, 0, SerialPort1.BytesToRead), 0)
+                Serial_buffer_count = SerialPort1.Read(Serial_buffer, 0, SerialPort1.BytesToRead)
 
                 For i = 0 To Serial_buffer_count - 1
                     strRx = strRx & Chr(CInt(Serial_buffer(i)))
