@@ -229,7 +229,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' This is the same as the English handler except for the culture and the label offsets, so
-    ''' changes must be made in all three.
+    ''' changes must be made in all four (with the Nederlands handler).
     ''' </summary>
     Private Sub GermanToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GermanToolStripMenuItem.Click
         Dim cbx_visibility As Boolean = CheckBox1.Visible
