@@ -546,11 +546,10 @@ Partial Public Class Form1
     End Sub
 
 
-    Public Sub DDoDiagnosticsToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DDoDiagnosticsToolStripMenuItem4.Click
+    Public Async Sub DDoDiagnosticsToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DDoDiagnosticsToolStripMenuItem4.Click
 
         Dim out_tx As String
         Dim i, j As Integer
-        Dim t1, t2 As Date
         Dim message_array_tx() As Byte
         Dim display_msg As String
 
@@ -587,12 +586,8 @@ Partial Public Class Form1
                     message_array_tx(3) = &H40
 
                     Form2.SerialPort1.Write(message_array_tx, 0, 4)
-                    ' Busy-waits on the UI thread for about one second, so the form does not
-                    ' respond during the wait.
-                    t1 = TimeOfDay
-                    Do
-                        t2 = TimeOfDay
-                    Loop Until (t2 - t1).Seconds >= 1
+                    ' Waits one second without holding the UI thread, so the form still responds.
+                    Await Tasks.Task.Delay(1000)
                     Exit For
 
                 End If
@@ -647,18 +642,26 @@ Partial Public Class Form1
     Private Sub DDoDiagnosticsToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DDoDiagnosticsToolStripMenuItem6.Click
 
         Dim out_tx As String
+        Dim display_msg As String
 
         ' >R at the monitor Id
         'Send message 
+        Try
 
-        Form5.TextBox1.Text = Mid(DDoDiagnosticsToolStripMenuItem6.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
+            Form5.TextBox1.Text = Mid(DDoDiagnosticsToolStripMenuItem6.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
 
-        out_tx = ">" + "R"
+            out_tx = ">" + "R"
 
-        Form2.SerialPort1.Write(out_tx)
-        Form5.TextBox1.Text = "TX>" + vbCrLf + out_tx + vbCrLf + Form5.TextBox1.Text
+            Form2.SerialPort1.Write(out_tx)
+            Form5.TextBox1.Text = "TX>" + vbCrLf + out_tx + vbCrLf + Form5.TextBox1.Text
 
-        CommandToolStripMenuItem.HideDropDown()
+            CommandToolStripMenuItem.HideDropDown()
+
+        Catch ex As Exception
+
+            display_msg = ex.ToString()
+            MsgBox(display_msg)
+        End Try
 
     End Sub
 

@@ -9,7 +9,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Runs once per tick. It advances each reporting node's contact timer, moves nodes between the
-    ''' active and missing panels, redraws the signal bars and builds the tooltip text.
+    ''' active and missing panels, redraws the signal bars and sets each node box's tooltip text.
     ''' </summary>
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         Dim tooltip_text As String
@@ -102,6 +102,7 @@ Partial Public Class Form1
                 End If
 
             End If
+            ToolTip3.SetToolTip(PctArray(index), tooltip_text)
 
 
         Next

@@ -212,19 +212,24 @@ Partial Public Class Form1
         CAL_TEST = True
         ' The log window is built newest-first by prepending. The command title is added before
         ' the write and the "TX>" line after it, so the TX line ends up above its title.
-        Form5.TextBox1.Text = Mid(Me.RequestLocalSIDMapToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
-        ' The count passed to Write must match the packet length. It is 2 here and in the other
-        ' handlers matches their arrays; change both together.
-        Form2.SerialPort1.Write(PacketArray, 0, 2)
+        Try
+            Form5.TextBox1.Text = Mid(Me.RequestLocalSIDMapToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
+            ' The count passed to Write must match the packet length. It is 2 here and in the
+            ' other handlers matches their arrays; change both together.
+            Form2.SerialPort1.Write(PacketArray, 0, 2)
 
-        'Create Output and update form 5
-        message = "0xD3 0x03"
-        ' This is reached only when Write did not throw, so a failed send leaves the title without
-        ' a TX line.
-        Form5.TextBox1.Text = "TX>" & vbNewLine & message & vbNewLine & Form5.TextBox1.Text
+            'Create Output and update form 5
+            message = "0xD3 0x03"
+            ' This is reached only when Write did not throw, so a failed send leaves the title
+            ' without a TX line.
+            Form5.TextBox1.Text = "TX>" & vbNewLine & message & vbNewLine & Form5.TextBox1.Text
 
-        ' This closes the Command menu after sending so it does not stay open over the form.
-        CommandToolStripMenuItem.HideDropDown()
+            ' This closes the Command menu after sending so it does not stay open over the form.
+            CommandToolStripMenuItem.HideDropDown()
+        Catch ex As Exception
+            message = ex.ToString
+            MsgBox(message)
+        End Try
     End Sub
 
     Private Sub TestNodeZWaveToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TestNodeZWaveToolStripMenuItem.Click
@@ -233,8 +238,12 @@ Partial Public Class Form1
         Dim PacketArray() As Byte = {&H70, ZWave_ID0, ZWave_ID1, ZWave_ID2, ZWave_PR, &H1, ZWave_MD0, ZWave_MD1}
 
         'Send Packet
-        Form5.TextBox1.Text = Mid(Me.TestNodeZWaveToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
-        Form2.SerialPort1.Write(PacketArray, 0, 8)
+        Try
+            Form5.TextBox1.Text = Mid(Me.TestNodeZWaveToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
+            Form2.SerialPort1.Write(PacketArray, 0, 8)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
 
     End Sub
 
@@ -244,8 +253,12 @@ Partial Public Class Form1
         Dim PacketArray() As Byte = {&H50, ZWave_ID0, ZWave_ID1, ZWave_ID2, ZWave_PR, &H0}
 
         'Send Packet
-        Form5.TextBox1.Text = Mid(Me.AlarmZWaveToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
-        Form2.SerialPort1.Write(PacketArray, 0, 6)
+        Try
+            Form5.TextBox1.Text = Mid(Me.AlarmZWaveToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
+            Form2.SerialPort1.Write(PacketArray, 0, 6)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
 
     End Sub
 
@@ -255,8 +268,12 @@ Partial Public Class Form1
         Dim PacketArray() As Byte = {&H51, ZWave_ID0, ZWave_ID1, ZWave_ID2, ZWave_PR}
 
         'Send Packet
-        Form5.TextBox1.Text = Mid(Me.AlarmStopZWaveToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
-        Form2.SerialPort1.Write(PacketArray, 0, 5)
+        Try
+            Form5.TextBox1.Text = Mid(Me.AlarmStopZWaveToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
+            Form2.SerialPort1.Write(PacketArray, 0, 5)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
 
     End Sub
 
@@ -270,14 +287,19 @@ Partial Public Class Form1
 
         ' Mid from position 5 drops the first four characters of the menu text. Text of four
         ' characters or fewer gives an empty title.
-        Form5.TextBox1.Text = Mid(Me.GetRMIDToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
-        Form2.SerialPort1.Write(PacketArray, 0, 1)
+        Try
+            Form5.TextBox1.Text = Mid(Me.GetRMIDToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
+            Form2.SerialPort1.Write(PacketArray, 0, 1)
 
-        'Create Output and update form 5
-        message = "0xE6"
-        Form5.TextBox1.Text = "TX>" & vbNewLine & message & vbNewLine & Form5.TextBox1.Text
+            'Create Output and update form 5
+            message = "0xE6"
+            Form5.TextBox1.Text = "TX>" & vbNewLine & message & vbNewLine & Form5.TextBox1.Text
 
-        CommandToolStripMenuItem.HideDropDown()
+            CommandToolStripMenuItem.HideDropDown()
+        Catch ex As Exception
+            message = ex.ToString
+            MsgBox(message)
+        End Try
     End Sub
 
     Private Sub ResetMonitorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResetMonitorToolStripMenuItem.Click

@@ -18,9 +18,9 @@ Public Class Form2
 
     Private Sub Form2_Activated(sender As Object, e As EventArgs) Handles MyBase.Activated
 
-        ' Activated runs each time the dialog regains focus, so every activation swaps in a new
-        ' unopened SerialPort and lists the ports again.
-        SerialPort1 = New SerialPort
+        ' Activated runs each time the dialog regains focus: the first one makes the SerialPort,
+        ' which set_port closes and reopens on each OK, and each one lists the ports again.
+        If SerialPort1 Is Nothing Then SerialPort1 = New SerialPort
         Call serialport_detect()
 
     End Sub
@@ -132,7 +132,7 @@ L0:
 
     End Sub
 
-    Public Sub Read()
+    Public Function Read() As String
 
         Dim inByte As Byte
         Dim reading As String = ""
@@ -158,7 +158,9 @@ L0:
             End Try
         Loop
 
-    End Sub
+        Read = reading
+
+    End Function
 
     Public Function Get_response() As String
 
@@ -284,14 +286,15 @@ L0:
 
         Dim ports() As String = IO.Ports.SerialPort.GetPortNames()
         Dim port As String
+        Dim picked As Object = ComboBox1.SelectedItem
 
         Me.ComboBox1.Items.Clear()
         For Each port In ports
             Me.ComboBox1.Items.Add(port)
         Next
-        ' With no ports, the selection stays at -1.
+        ' With no ports, the selection stays at -1; a port picked before stays picked while listed.
         If ComboBox1.Items.Count > 0 Then
-            ComboBox1.SelectedIndex = 0
+            ComboBox1.SelectedIndex = Math.Max(0, Array.IndexOf(ports, picked))
         End If
         ComboBox2.SelectedIndex = 3
         ComboBox3.SelectedIndex = 0

@@ -19,8 +19,12 @@ Public Class Form8
         Dim PacketArray() As Byte = {&H71, ZWave_ID0, ZWave_ID1, ZWave_ID2, ZWave_PR, CByte(DT), CByte(SF)}
 
         'Send Packet
-        Form5.TextBox1.Text = Mid(Form1.FaultZWaveToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
-        Form2.SerialPort1.Write(PacketArray, 0, 7)
+        Try
+            Form5.TextBox1.Text = Mid(Form1.FaultZWaveToolStripMenuItem.Text, 5) & vbNewLine & NormalMessageBarrier & vbNewLine & Form5.TextBox1.Text
+            Form2.SerialPort1.Write(PacketArray, 0, 7)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
     End Sub
 
 End Class

@@ -7,9 +7,20 @@ Public Class StartAndSerialTests
         Check(Form1.Label3.Text = "Active Nodes" And Form1.Label4.Text = "Missing Nodes", "the panel labels")
     End Sub
 
-    Public Sub Learn_In_with_no_port_set_up_says_SerialPortSetupError()
+    Public Sub Commands_with_no_port_set_up_say_so_and_the_program_goes_on()
         Form1.Button1.PerformClick()
         Until(Function() MessageSaid("Set up the serial port first"), "SerialPortSetupError")
+        For Each item In {Form1.DDoDiagnosticsToolStripMenuItem6, Form1.RequestLocalSIDMapToolStripMenuItem, Form1.TestNodeZWaveToolStripMenuItem,
+                          Form1.AlarmZWaveToolStripMenuItem, Form1.AlarmStopZWaveToolStripMenuItem, Form1.GetRMIDToolStripMenuItem}
+            Messages.Clear()
+            item.PerformClick()
+            Until(Function() MessageSaid("NullReferenceException"), "the handler's own message for " & item.Text)
+        Next
+        Messages.Clear()
+        Form1.FaultZWaveToolStripMenuItem.PerformClick()
+        Form8.Button1.PerformClick()
+        Until(Function() MessageSaid("NullReferenceException"), "Form8's own message")
+        Form8.Hide()
     End Sub
 
     Public Sub File_Open_shows_the_bin_file_dialog()
@@ -25,8 +36,20 @@ Public Class StartAndSerialTests
         Device.Start()
         Form1.SetupToolStripMenuItem.PerformClick()
         Check(Form2.Visible, "Form2 shown")
+        ' Activated again while the port is open: the pick and the open port stay.
+        Form2.ComboBox1.SelectedIndex = Form2.ComboBox1.Items.Count - 1
+        Dim picked As Object = Form2.ComboBox1.SelectedItem
+        Form1.Activate()
+        Pump(0.5)
+        Form1.SetupToolStripMenuItem.PerformClick()
+        Pump(0.5)
+        Check(Equals(Form2.ComboBox1.SelectedItem, picked), "the pick kept: " & CStr(Form2.ComboBox1.SelectedItem))
+        Messages.Clear()
         Form2.Button2.PerformClick()
         Check(Not Form2.Visible, "Cancel hides Form2")
+        Form5.TextBox3.Text = ""
+        Until(Function() Form5.TextBox3.Text.Contains("RX2"), "polling to go on")
+        Check(Form2.SerialPort1.IsOpen And Not MessageSaid("not available"), "the open port kept")
     End Sub
 
     Public Sub Setup_OK_with_no_port_chosen_says_SerialPortConnectionError()
@@ -70,6 +93,7 @@ Public Class ReceivePathTests
         ' (150 - 35) * 86 / 169 - 6 = 52.52, rounded to 53; device ID 0A0312.
         Check(tip.Controls(2).Text.Contains("53 dBm") And tip.Controls(3).Text.Contains("0A0312") And tip.Controls(4).Text.Contains("Last Contact"), "RSSI, device ID and last contact: " & tip.Controls(2).Text & tip.Controls(3).Text)
         Form1.MouseLeaveHandler(b, EventArgs.Empty)
+        Until(Function() Form1.ToolTip3.GetToolTip(b).Contains("0A0312"), "Timer2's text in the node box's tooltip")
     End Sub
 
     Public Sub A_silent_node_moves_to_Missing_after_node_timeout()
@@ -171,7 +195,13 @@ Public Class CommandTests
 
     Public Sub Remote_SID_map_lists_that_nodes_SIDs()
         Form1.ToolStripComboBox2.Text = "7"
+        Form5.TextBox1.Text = ""
+        Dim clicked As DateTime = DateTime.Now
         Form1.DDoDiagnosticsToolStripMenuItem4.PerformClick()
+        Check(Not Form5.TextBox1.Text.Contains(">N 07"), "the form free during the second before the request")
+        Until(Function() Form5.TextBox1.Text.Contains(">N 07"), "the request in the sent log")
+        Check((DateTime.Now - clicked).TotalSeconds >= 0.9, "a second's wait after waking the first other node")
+        Device.Heard(">y 1 wake node")
         Device.Heard(">N 07")
         Dim body As String = DialogResultText()
         Check(body.Contains("Alarm SID map received") And body.Contains("(1,5,7,9,12)"), "the SID list: " & body)
