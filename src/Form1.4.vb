@@ -230,7 +230,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' This is the same as the English handler except for the culture and the label offsets, so
-    ''' changes must be made in all four (with the Nederlands handler).
+    ''' changes must be made in all three.
     ''' </summary>
     Private Sub GermanToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GermanToolStripMenuItem.Click
         Dim cbx_visibility As Boolean = CheckBox1.Visible
@@ -313,10 +313,11 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' This is the same as the English handler except for the culture and the label offsets.
+    ''' Nederlands uses it too, with its own culture and the French offsets.
     ''' </summary>
-    Private Sub FrenchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FrenchToolStripMenuItem.Click
+    Private Sub FrenchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FrenchToolStripMenuItem.Click, NederlandsToolStripMenuItem.Click
         Dim cbx_visibility As Boolean = CheckBox1.Visible
-        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("fr")
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(If(sender Is NederlandsToolStripMenuItem, "nl", "fr"))
         Dim resources As New System.ComponentModel.ComponentResourceManager(GetType(Form1))
         Dim resxhndlr As New ResourceHandler
 
@@ -367,88 +368,7 @@ Partial Public Class Form1
             resources1.ApplyResources(c, c.Name)
         Next
         resources1.ApplyResources(Node_Commands, "$this")
-        ' This position is specific to French and matches the length of its caption.
-        Node_Commands.Label1.Location = New Point(114, 9)
-        Node_Commands.Label1.Text = resxhndlr.GetTranslatedString("Node") & Space(1) & Node_Commands.index
-        Node_Commands.ToolTip1.ToolTipTitle = resxhndlr.GetTranslatedString("NodeStatus")
-        Node_Commands.ToolTip2.ToolTipTitle = resxhndlr.GetTranslatedString("FaultDetails")
-        Node_Commands.ToolTip3.ToolTipTitle = resxhndlr.GetTranslatedString("IdInformation")
-        Node_Commands.ToolTip4.ToolTipTitle = resxhndlr.GetTranslatedString("AlarmBatteryVoltage")
-        Node_Commands.ToolTip5.ToolTipTitle = resxhndlr.GetTranslatedString("FaultEventsLog")
-
-        Dim resources2 As New System.ComponentModel.ComponentResourceManager(GetType(Form2))
-        For Each c As Control In Form2.Controls
-            resources2.ApplyResources(c, c.Name)
-        Next
-        resources2.ApplyResources(Form2, "$this")
-
-        Dim resources3 As New System.ComponentModel.ComponentResourceManager(GetType(Form5))
-        resources3.ApplyResources(Form5, "$this")
-
-        Dim resources4 As New System.ComponentModel.ComponentResourceManager(GetType(Form3))
-        For Each c As Control In Form3.Controls
-            resources4.ApplyResources(c, c.Name)
-        Next
-        resources4.ApplyResources(Form3, "$this")
-    End Sub
-
-    ''' <summary>
-    ''' This is the same as the English handler except for the culture and the label offsets.
-    ''' </summary>
-    Private Sub NederlandsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NederlandsToolStripMenuItem.Click
-        Dim cbx_visibility As Boolean = CheckBox1.Visible
-        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("nl")
-        Dim resources As New System.ComponentModel.ComponentResourceManager(GetType(Form1))
-        Dim resxhndlr As New ResourceHandler
-
-        For Each c As Control In Controls
-            If TypeOf c Is Button Then
-                resources.ApplyResources(c, c.Name)
-                Button1.Location = New Point(Me.Width - Button1.Width - 75, 58)
-            End If
-            If TypeOf c Is Label Then
-                resources.ApplyResources(c, c.Name)
-                Label2.Visible = False
-                Label3.Visible = False
-                Label4.Visible = False
-                If mesh_id <> -1 Then
-                    Label2.Text = resxhndlr.GetTranslatedString("MeshID") & mesh_id
-                End If
-                Label1.Location = New Point(PictureBox2.Location.X + PictureBox2.Width / 2 + 170, PictureBox2.Location.Y - 30)
-                Label2.Location = New Point(PictureBox2.Location.X + PictureBox2.Width / 2 - 100, PictureBox2.Location.Y - 40)
-                Label3.Location = New Point(PictureBox2.Location.X + PictureBox2.Width / 2 - Label3.Width / 2, PictureBox2.Location.Y + 5)
-                Label4.Location = New Point(PictureBox1.Location.X + PictureBox1.Width / 2 - Label4.Width / 2, PictureBox1.Location.Y + 5)
-
-                Label2.Visible = True
-                Label3.Visible = True
-                Label4.Visible = True
-
-            End If
-            If TypeOf c Is CheckBox Then
-                resources.ApplyResources(c, c.Name)
-                CheckBox1.Visible = cbx_visibility
-            End If
-
-
-            If TypeOf c Is MenuStrip Then
-                Dim menu As MenuStrip = c
-
-                For i As Integer = 0 To menu.Items.Count - 1
-                    resources.ApplyResources(menu.Items(i), menu.Items(i).Name)
-                    For j As Integer = 0 To DirectCast(menu.Items(i), ToolStripMenuItem).DropDownItems.Count - 1
-                        resources.ApplyResources(DirectCast(menu.Items(i), ToolStripMenuItem).DropDownItems(j), DirectCast(menu.Items(i), ToolStripMenuItem).DropDownItems(j).Name)
-                    Next j
-                Next i
-            End If
-        Next
-
-        'Change language on forms
-        Dim resources1 As New System.ComponentModel.ComponentResourceManager(GetType(Node_Commands))
-        For Each c As Control In Node_Commands.Controls
-            resources1.ApplyResources(c, c.Name)
-        Next
-        resources1.ApplyResources(Node_Commands, "$this")
-        ' This position is specific to Dutch and matches the length of its caption.
+        ' This position is specific to French (and Dutch) and matches the length of its caption.
         Node_Commands.Label1.Location = New Point(114, 9)
         Node_Commands.Label1.Text = resxhndlr.GetTranslatedString("Node") & Space(1) & Node_Commands.index
         Node_Commands.ToolTip1.ToolTipTitle = resxhndlr.GetTranslatedString("NodeStatus")
