@@ -11,13 +11,13 @@ Partial Class Form1
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
-    Friend WithEvents DDoDiagnosticsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DDoDiagnosticsToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DDoDiagnosticsToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DDoDiagnosticsToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DDoDiagnosticsToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DDoDiagnosticsToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DDoDiagnosticsToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MeshMonitorInformationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LocateFaultyAlarmsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MissingNodesCheckToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoveMissingNodesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MissingNodesReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlarmStatusToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TestAlarmToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripComboBox3 As System.Windows.Forms.ToolStripComboBox
     Friend WithEvents ToolStripComboBox4 As System.Windows.Forms.ToolStripComboBox
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
@@ -35,7 +35,7 @@ Partial Class Form1
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents DDoDiagnosticsToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoteSIDMapToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripComboBox2 As System.Windows.Forms.ToolStripComboBox
     Friend WithEvents FrenchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

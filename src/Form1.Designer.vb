@@ -20,29 +20,29 @@ Partial Class Form1
         Me.SerialPortToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SetupToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CommandToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.DDoDiagnosticsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MeshMonitorInformationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
-        Me.DDoDiagnosticsToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LocateFaultyAlarmsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
-        Me.DDoDiagnosticsToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MissingNodesCheckToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
-        Me.DDoDiagnosticsToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RemoveMissingNodesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
-        Me.DDoDiagnosticsToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RemoteSIDMapToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripComboBox2 = New System.Windows.Forms.ToolStripComboBox()
         Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
-        Me.DDoDiagnosticsToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MissingNodesReportToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
-        Me.DDoDiagnosticsToolStripMenuItem7 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AlarmStatusToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripComboBox3 = New System.Windows.Forms.ToolStripComboBox()
         Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
-        Me.DDoDiagnosticsToolStripMenuItem8 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TestAlarmToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripComboBox4 = New System.Windows.Forms.ToolStripComboBox()
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
         Me.ChirpMonitorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator13 = New System.Windows.Forms.ToolStripSeparator()
         Me.JoinNetworkExternallyToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SaveNetworkInformationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RequestLocalSIDMapToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TestNodeZWaveToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AlarmZWaveToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -154,54 +154,54 @@ Partial Class Form1
         'CommandToolStripMenuItem
         '
         resources.ApplyResources(Me.CommandToolStripMenuItem, "CommandToolStripMenuItem")
-        Me.CommandToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DDoDiagnosticsToolStripMenuItem, Me.ToolStripSeparator1, Me.DDoDiagnosticsToolStripMenuItem1, Me.ToolStripSeparator2, Me.DDoDiagnosticsToolStripMenuItem2, Me.ToolStripSeparator3, Me.DDoDiagnosticsToolStripMenuItem3, Me.ToolStripSeparator4, Me.DDoDiagnosticsToolStripMenuItem4, Me.ToolStripSeparator5, Me.DDoDiagnosticsToolStripMenuItem6, Me.ToolStripSeparator6, Me.DDoDiagnosticsToolStripMenuItem7, Me.ToolStripSeparator7, Me.DDoDiagnosticsToolStripMenuItem8, Me.ToolStripSeparator8, Me.ChirpMonitorToolStripMenuItem, Me.ToolStripSeparator13, Me.JoinNetworkExternallyToolStripMenuItem, Me.ToolStripMenuItem1, Me.RequestLocalSIDMapToolStripMenuItem, Me.TestNodeZWaveToolStripMenuItem, Me.AlarmZWaveToolStripMenuItem, Me.AlarmStopZWaveToolStripMenuItem, Me.FaultZWaveToolStripMenuItem, Me.GetRMIDToolStripMenuItem, Me.ResetMonitorToolStripMenuItem, Me.E8ToolStripMenuItem, Me.E6ToolStripMenuItem, Me.E2ToolStripMenuItem, Me.D1ToolStripMenuItem})
+        Me.CommandToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MeshMonitorInformationToolStripMenuItem, Me.ToolStripSeparator1, Me.LocateFaultyAlarmsToolStripMenuItem, Me.ToolStripSeparator2, Me.MissingNodesCheckToolStripMenuItem, Me.ToolStripSeparator3, Me.RemoveMissingNodesToolStripMenuItem, Me.ToolStripSeparator4, Me.RemoteSIDMapToolStripMenuItem, Me.ToolStripSeparator5, Me.MissingNodesReportToolStripMenuItem, Me.ToolStripSeparator6, Me.AlarmStatusToolStripMenuItem, Me.ToolStripSeparator7, Me.TestAlarmToolStripMenuItem, Me.ToolStripSeparator8, Me.ChirpMonitorToolStripMenuItem, Me.ToolStripSeparator13, Me.JoinNetworkExternallyToolStripMenuItem, Me.SaveNetworkInformationToolStripMenuItem, Me.RequestLocalSIDMapToolStripMenuItem, Me.TestNodeZWaveToolStripMenuItem, Me.AlarmZWaveToolStripMenuItem, Me.AlarmStopZWaveToolStripMenuItem, Me.FaultZWaveToolStripMenuItem, Me.GetRMIDToolStripMenuItem, Me.ResetMonitorToolStripMenuItem, Me.E8ToolStripMenuItem, Me.E6ToolStripMenuItem, Me.E2ToolStripMenuItem, Me.D1ToolStripMenuItem})
         Me.CommandToolStripMenuItem.Name = "CommandToolStripMenuItem"
         '
-        'DDoDiagnosticsToolStripMenuItem
+        'MeshMonitorInformationToolStripMenuItem
         '
-        resources.ApplyResources(Me.DDoDiagnosticsToolStripMenuItem, "DDoDiagnosticsToolStripMenuItem")
-        Me.DDoDiagnosticsToolStripMenuItem.Name = "DDoDiagnosticsToolStripMenuItem"
+        resources.ApplyResources(Me.MeshMonitorInformationToolStripMenuItem, "MeshMonitorInformationToolStripMenuItem")
+        Me.MeshMonitorInformationToolStripMenuItem.Name = "MeshMonitorInformationToolStripMenuItem"
         '
         'ToolStripSeparator1
         '
         resources.ApplyResources(Me.ToolStripSeparator1, "ToolStripSeparator1")
         Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
         '
-        'DDoDiagnosticsToolStripMenuItem1
+        'LocateFaultyAlarmsToolStripMenuItem
         '
-        resources.ApplyResources(Me.DDoDiagnosticsToolStripMenuItem1, "DDoDiagnosticsToolStripMenuItem1")
-        Me.DDoDiagnosticsToolStripMenuItem1.Name = "DDoDiagnosticsToolStripMenuItem1"
+        resources.ApplyResources(Me.LocateFaultyAlarmsToolStripMenuItem, "LocateFaultyAlarmsToolStripMenuItem")
+        Me.LocateFaultyAlarmsToolStripMenuItem.Name = "LocateFaultyAlarmsToolStripMenuItem"
         '
         'ToolStripSeparator2
         '
         resources.ApplyResources(Me.ToolStripSeparator2, "ToolStripSeparator2")
         Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
         '
-        'DDoDiagnosticsToolStripMenuItem2
+        'MissingNodesCheckToolStripMenuItem
         '
-        resources.ApplyResources(Me.DDoDiagnosticsToolStripMenuItem2, "DDoDiagnosticsToolStripMenuItem2")
-        Me.DDoDiagnosticsToolStripMenuItem2.Name = "DDoDiagnosticsToolStripMenuItem2"
+        resources.ApplyResources(Me.MissingNodesCheckToolStripMenuItem, "MissingNodesCheckToolStripMenuItem")
+        Me.MissingNodesCheckToolStripMenuItem.Name = "MissingNodesCheckToolStripMenuItem"
         '
         'ToolStripSeparator3
         '
         resources.ApplyResources(Me.ToolStripSeparator3, "ToolStripSeparator3")
         Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
         '
-        'DDoDiagnosticsToolStripMenuItem3
+        'RemoveMissingNodesToolStripMenuItem
         '
-        resources.ApplyResources(Me.DDoDiagnosticsToolStripMenuItem3, "DDoDiagnosticsToolStripMenuItem3")
-        Me.DDoDiagnosticsToolStripMenuItem3.Name = "DDoDiagnosticsToolStripMenuItem3"
+        resources.ApplyResources(Me.RemoveMissingNodesToolStripMenuItem, "RemoveMissingNodesToolStripMenuItem")
+        Me.RemoveMissingNodesToolStripMenuItem.Name = "RemoveMissingNodesToolStripMenuItem"
         '
         'ToolStripSeparator4
         '
         resources.ApplyResources(Me.ToolStripSeparator4, "ToolStripSeparator4")
         Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
         '
-        'DDoDiagnosticsToolStripMenuItem4
+        'RemoteSIDMapToolStripMenuItem
         '
-        resources.ApplyResources(Me.DDoDiagnosticsToolStripMenuItem4, "DDoDiagnosticsToolStripMenuItem4")
-        Me.DDoDiagnosticsToolStripMenuItem4.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripComboBox2})
-        Me.DDoDiagnosticsToolStripMenuItem4.Name = "DDoDiagnosticsToolStripMenuItem4"
+        resources.ApplyResources(Me.RemoteSIDMapToolStripMenuItem, "RemoteSIDMapToolStripMenuItem")
+        Me.RemoteSIDMapToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripComboBox2})
+        Me.RemoteSIDMapToolStripMenuItem.Name = "RemoteSIDMapToolStripMenuItem"
         '
         'ToolStripComboBox2
         '
@@ -214,21 +214,21 @@ Partial Class Form1
         resources.ApplyResources(Me.ToolStripSeparator5, "ToolStripSeparator5")
         Me.ToolStripSeparator5.Name = "ToolStripSeparator5"
         '
-        'DDoDiagnosticsToolStripMenuItem6
+        'MissingNodesReportToolStripMenuItem
         '
-        resources.ApplyResources(Me.DDoDiagnosticsToolStripMenuItem6, "DDoDiagnosticsToolStripMenuItem6")
-        Me.DDoDiagnosticsToolStripMenuItem6.Name = "DDoDiagnosticsToolStripMenuItem6"
+        resources.ApplyResources(Me.MissingNodesReportToolStripMenuItem, "MissingNodesReportToolStripMenuItem")
+        Me.MissingNodesReportToolStripMenuItem.Name = "MissingNodesReportToolStripMenuItem"
         '
         'ToolStripSeparator6
         '
         resources.ApplyResources(Me.ToolStripSeparator6, "ToolStripSeparator6")
         Me.ToolStripSeparator6.Name = "ToolStripSeparator6"
         '
-        'DDoDiagnosticsToolStripMenuItem7
+        'AlarmStatusToolStripMenuItem
         '
-        resources.ApplyResources(Me.DDoDiagnosticsToolStripMenuItem7, "DDoDiagnosticsToolStripMenuItem7")
-        Me.DDoDiagnosticsToolStripMenuItem7.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripComboBox3})
-        Me.DDoDiagnosticsToolStripMenuItem7.Name = "DDoDiagnosticsToolStripMenuItem7"
+        resources.ApplyResources(Me.AlarmStatusToolStripMenuItem, "AlarmStatusToolStripMenuItem")
+        Me.AlarmStatusToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripComboBox3})
+        Me.AlarmStatusToolStripMenuItem.Name = "AlarmStatusToolStripMenuItem"
         '
         'ToolStripComboBox3
         '
@@ -241,11 +241,11 @@ Partial Class Form1
         resources.ApplyResources(Me.ToolStripSeparator7, "ToolStripSeparator7")
         Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
         '
-        'DDoDiagnosticsToolStripMenuItem8
+        'TestAlarmToolStripMenuItem
         '
-        resources.ApplyResources(Me.DDoDiagnosticsToolStripMenuItem8, "DDoDiagnosticsToolStripMenuItem8")
-        Me.DDoDiagnosticsToolStripMenuItem8.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripComboBox4})
-        Me.DDoDiagnosticsToolStripMenuItem8.Name = "DDoDiagnosticsToolStripMenuItem8"
+        resources.ApplyResources(Me.TestAlarmToolStripMenuItem, "TestAlarmToolStripMenuItem")
+        Me.TestAlarmToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripComboBox4})
+        Me.TestAlarmToolStripMenuItem.Name = "TestAlarmToolStripMenuItem"
         '
         'ToolStripComboBox4
         '
@@ -273,10 +273,10 @@ Partial Class Form1
         resources.ApplyResources(Me.JoinNetworkExternallyToolStripMenuItem, "JoinNetworkExternallyToolStripMenuItem")
         Me.JoinNetworkExternallyToolStripMenuItem.Name = "JoinNetworkExternallyToolStripMenuItem"
         '
-        'ToolStripMenuItem1
+        'SaveNetworkInformationToolStripMenuItem
         '
-        resources.ApplyResources(Me.ToolStripMenuItem1, "ToolStripMenuItem1")
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
+        resources.ApplyResources(Me.SaveNetworkInformationToolStripMenuItem, "SaveNetworkInformationToolStripMenuItem")
+        Me.SaveNetworkInformationToolStripMenuItem.Name = "SaveNetworkInformationToolStripMenuItem"
         '
         'RequestLocalSIDMapToolStripMenuItem
         '

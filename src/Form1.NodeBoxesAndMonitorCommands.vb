@@ -353,7 +353,7 @@ Partial Public Class Form1
         Next
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub SaveNetworkInformationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveNetworkInformationToolStripMenuItem.Click
         Dim PacketArray() As Byte = {&H3E, &H76}
         Dim message As String
 

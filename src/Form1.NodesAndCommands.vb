@@ -356,7 +356,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Sub DDoDiagnosticsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DDoDiagnosticsToolStripMenuItem.Click
+    Sub MeshMonitorInformationToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MeshMonitorInformationToolStripMenuItem.Click
 
         Dim out_tx As String
 
@@ -369,7 +369,7 @@ Partial Public Class Form1
 
             ' Mid from position 5 drops the first four characters of the menu text. Log entries
             ' are prepended, so the newest appears at the top.
-            Form5.TextBox1.Text = Mid(DDoDiagnosticsToolStripMenuItem.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
+            Form5.TextBox1.Text = Mid(MeshMonitorInformationToolStripMenuItem.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
 
             out_tx = ">" + "M"
             Form2.SerialPort1.Write(out_tx)
@@ -386,7 +386,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DDoDiagnosticsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DDoDiagnosticsToolStripMenuItem1.Click
+    Private Sub LocateFaultyAlarmsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LocateFaultyAlarmsToolStripMenuItem.Click
 
         Dim out_tx As String
 
@@ -395,7 +395,7 @@ Partial Public Class Form1
 
         Try
 
-            Form5.TextBox1.Text = Mid(DDoDiagnosticsToolStripMenuItem1.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
+            Form5.TextBox1.Text = Mid(LocateFaultyAlarmsToolStripMenuItem.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
 
             out_tx = ">" + "L"
             Form2.SerialPort1.Write(out_tx)
@@ -414,7 +414,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DDoDiagnosticsToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DDoDiagnosticsToolStripMenuItem2.Click
+    Private Sub MissingNodesCheckToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MissingNodesCheckToolStripMenuItem.Click
 
         ' Frame is 10 bytes: the header &HD3 &H04 followed by 8 map bytes.
         Dim message_array_tx() As Byte = {&HD3, &H4, &HFF, &HFF, &HFF, &HFF, &HFF, &HFF, &HFF, &HFF}
@@ -452,7 +452,7 @@ Partial Public Class Form1
 
             Next
 
-            Form5.TextBox1.Text = Mid(DDoDiagnosticsToolStripMenuItem2.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
+            Form5.TextBox1.Text = Mid(MissingNodesCheckToolStripMenuItem.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
 
             Form2.SerialPort1.Write(message_array_tx, 0, 10)
             Form5.TextBox1.Text = "TX>" + vbCrLf + out_tx + vbCrLf + Form5.TextBox1.Text
@@ -471,7 +471,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DDoDiagnosticsToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DDoDiagnosticsToolStripMenuItem3.Click
+    Private Sub RemoveMissingNodesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveMissingNodesToolStripMenuItem.Click
 
         Dim display_msg As String
         Dim message_array_tx() As Byte = {&HD3, &H4, &HFF, &HFF, &HFF, &HFF, &HFF, &HFF, &HFF, &HFF}
@@ -525,7 +525,7 @@ Partial Public Class Form1
 
                 Next
 
-                Form5.TextBox1.Text = Mid(DDoDiagnosticsToolStripMenuItem3.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
+                Form5.TextBox1.Text = Mid(RemoveMissingNodesToolStripMenuItem.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
 
                 Form2.SerialPort1.Write(message_array_tx, 0, 10)
                 Form5.TextBox1.Text = "TX>" + vbCrLf + out_tx + vbCrLf + Form5.TextBox1.Text
@@ -546,7 +546,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Public Async Sub DDoDiagnosticsToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DDoDiagnosticsToolStripMenuItem4.Click
+    Public Async Sub RemoteSIDMapToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoteSIDMapToolStripMenuItem.Click
 
         Dim out_tx As String
         Dim i, j As Integer
@@ -558,7 +558,7 @@ Partial Public Class Form1
         'Send message 
         Try
 
-            Form5.TextBox1.Text = Mid(DDoDiagnosticsToolStripMenuItem4.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
+            Form5.TextBox1.Text = Mid(RemoteSIDMapToolStripMenuItem.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
 
 
             ' Val returns 0 for non-numeric text, so an empty combo box targets SID 0.
@@ -622,14 +622,14 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DDoDiagnosticsToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LearnInToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim out_tx As String
         Dim message_array_tx() As Byte = {&HD3, &H12, &H1}
 
         ' 0xD3 0x12 0x01
         'Send message 
-        Form5.TextBox1.Text = Mid(DDoDiagnosticsToolStripMenuItem.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
+        Form5.TextBox1.Text = Mid(MeshMonitorInformationToolStripMenuItem.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
 
         Form2.SerialPort1.Write(message_array_tx, 0, 3)
 
@@ -639,7 +639,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DDoDiagnosticsToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DDoDiagnosticsToolStripMenuItem6.Click
+    Private Sub MissingNodesReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MissingNodesReportToolStripMenuItem.Click
 
         Dim out_tx As String
         Dim display_msg As String
@@ -648,7 +648,7 @@ Partial Public Class Form1
         'Send message 
         Try
 
-            Form5.TextBox1.Text = Mid(DDoDiagnosticsToolStripMenuItem6.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
+            Form5.TextBox1.Text = Mid(MissingNodesReportToolStripMenuItem.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
 
             out_tx = ">" + "R"
 
@@ -666,7 +666,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub DDoDiagnosticsToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DDoDiagnosticsToolStripMenuItem7.Click
+    Private Sub AlarmStatusToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AlarmStatusToolStripMenuItem.Click
 
         Dim out_tx As String
         Dim i As Integer
@@ -676,7 +676,7 @@ Partial Public Class Form1
         'Send message 
         Try
 
-            Form5.TextBox1.Text = Mid(DDoDiagnosticsToolStripMenuItem7.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
+            Form5.TextBox1.Text = Mid(AlarmStatusToolStripMenuItem.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
 
 
             i = CInt(Val(ToolStripComboBox3.Text))
@@ -706,7 +706,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DDoDiagnosticsToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DDoDiagnosticsToolStripMenuItem8.Click
+    Private Sub TestAlarmToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestAlarmToolStripMenuItem.Click
 
         Dim out_tx As String
         Dim i As Integer
@@ -716,7 +716,7 @@ Partial Public Class Form1
         'Send message 
         Try
 
-            Form5.TextBox1.Text = Mid(DDoDiagnosticsToolStripMenuItem8.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
+            Form5.TextBox1.Text = Mid(TestAlarmToolStripMenuItem.Text, 5) + vbCrLf + NormalMessageBarrier + vbCrLf + Form5.TextBox1.Text
 
             i = CInt(Val(ToolStripComboBox4.Text))
 

@@ -17,7 +17,7 @@ Partial Public Class Form1
     Friend WithEvents FaultZWaveToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents GetRMIDToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ResetMonitorToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents SaveNetworkInformationToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents E8ToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ToolStripComboBox1 As ToolStripComboBox
     Friend WithEvents E6ToolStripMenuItem As ToolStripMenuItem

@@ -10,7 +10,7 @@ Public Class StartAndSerialTests
     Public Sub Commands_with_no_port_set_up_say_so_and_the_program_goes_on()
         Form1.Button1.PerformClick()
         Until(Function() MessageSaid("Set up the serial port first"), "SerialPortSetupError")
-        For Each item In {Form1.DDoDiagnosticsToolStripMenuItem6, Form1.RequestLocalSIDMapToolStripMenuItem, Form1.TestNodeZWaveToolStripMenuItem,
+        For Each item In {Form1.MissingNodesReportToolStripMenuItem, Form1.RequestLocalSIDMapToolStripMenuItem, Form1.TestNodeZWaveToolStripMenuItem,
                           Form1.AlarmZWaveToolStripMenuItem, Form1.AlarmStopZWaveToolStripMenuItem, Form1.GetRMIDToolStripMenuItem}
             Messages.Clear()
             item.PerformClick()
@@ -138,9 +138,9 @@ Public Class CommandTests
 
     Public Sub Each_plain_command_reaches_the_stand_in_and_is_logged_with_its_title()
         Form1.ToolStripComboBox1.Text = "5"
-        Dim jobs = {(Form1.DDoDiagnosticsToolStripMenuItem, ">M monitor information", "Mesh Monitor Information"),
-                    (Form1.DDoDiagnosticsToolStripMenuItem6, ">R missing nodes report", "Missing Nodes Report"),
-                    (Form1.ToolStripMenuItem1, ">v save network", "Save Network Information"),
+        Dim jobs = {(Form1.MeshMonitorInformationToolStripMenuItem, ">M monitor information", "Mesh Monitor Information"),
+                    (Form1.MissingNodesReportToolStripMenuItem, ">R missing nodes report", "Missing Nodes Report"),
+                    (Form1.SaveNetworkInformationToolStripMenuItem, ">v save network", "Save Network Information"),
                     (Form1.RequestLocalSIDMapToolStripMenuItem, "0xD3 0x03 local SID map", "Request Local SID Map"),
                     (Form1.TestNodeZWaveToolStripMenuItem, "Z-Wave 0x70 test node from 112233", "Z-Wave Test Node"),
                     (Form1.AlarmZWaveToolStripMenuItem, "Z-Wave 0x50 alarm from", "Z-Wave Alarm"),
@@ -178,7 +178,7 @@ Public Class CommandTests
     End Sub
 
     Public Sub Locate_faulty_alarms_opens_dialog_97_and_OK_closes_it()
-        Form1.DDoDiagnosticsToolStripMenuItem1.PerformClick()
+        Form1.LocateFaultyAlarmsToolStripMenuItem.PerformClick()
         Device.Heard(">L locate faulty alarms")
         Check(Form4.Visible And Form4.TextBox1.Text = "Locate Faulty Alarms" And Not Form1.Enabled, "dialog 97 with Form1 disabled")
         Until(Function() Form4.TextBox2.Text.Contains("Message delivered"), "the delivery")
@@ -187,7 +187,7 @@ Public Class CommandTests
 
     Public Sub Test_alarm_sends_T_with_the_picked_SID()
         Form1.ToolStripComboBox4.Text = "5"
-        Form1.DDoDiagnosticsToolStripMenuItem8.PerformClick()
+        Form1.TestAlarmToolStripMenuItem.PerformClick()
         Device.Heard(">T 05")
         Check(Form4.TextBox2.Text.Contains("Alarm#5 is being tested"), "dialog 112")
         CloseDialog()
@@ -197,7 +197,7 @@ Public Class CommandTests
         Form1.ToolStripComboBox2.Text = "7"
         Form5.TextBox1.Text = ""
         Dim clicked As DateTime = DateTime.Now
-        Form1.DDoDiagnosticsToolStripMenuItem4.PerformClick()
+        Form1.RemoteSIDMapToolStripMenuItem.PerformClick()
         Check(Not Form5.TextBox1.Text.Contains(">N 07"), "the form free during the second before the request")
         Until(Function() Form5.TextBox1.Text.Contains(">N 07"), "the request in the sent log")
         Check((DateTime.Now - clicked).TotalSeconds >= 0.9, "a second's wait after waking the first other node")
@@ -210,7 +210,7 @@ Public Class CommandTests
 
     Public Sub Status_ends_in_AlarmStatusReportReceived()
         Form1.ToolStripComboBox3.Text = "9"
-        Form1.DDoDiagnosticsToolStripMenuItem7.PerformClick()
+        Form1.AlarmStatusToolStripMenuItem.PerformClick()
         Device.Heard(">S 09")
         Check(DialogResultText().Contains("Alarm status report received"), "the status report")
         CloseDialog()
@@ -218,7 +218,7 @@ Public Class CommandTests
 
     Public Sub A_request_left_unanswered_times_out()
         Form1.ToolStripComboBox3.Text = "30"
-        Form1.DDoDiagnosticsToolStripMenuItem7.PerformClick()
+        Form1.AlarmStatusToolStripMenuItem.PerformClick()
         Device.Heard(">S 1E (no such node")
         Form4.ProgressBar1.Value = Form4.ProgressBar1.Maximum - 5
         Check(DialogResultText().Contains("Message response timed out") And Form4.TextBox2.ForeColor = Color.Red, "MessageResponseTimedOut in red")
@@ -228,21 +228,21 @@ Public Class CommandTests
     Public Sub Missing_nodes_check_lists_the_silent_node_and_removing_them_empties_it()
         Form1.Button1.PerformClick()
         Until(Function() Number_Of_Nodes = 5, "SID 12 learnt in")
-        Form1.DDoDiagnosticsToolStripMenuItem2.PerformClick()
+        Form1.MissingNodesCheckToolStripMenuItem.PerformClick()
         Device.Heard("0xD3 0x04 new SID map 1,5,7,9,12")
         Dim body As String = DialogResultText()
         Check(body.Contains("missing nodes reported") And body.Contains("(12)") And Form1.Missing_Map = (1UL << 12), "SID 12 missing: " & body)
         CloseDialog()
 
         Messages.Clear()
-        Form1.DDoDiagnosticsToolStripMenuItem3.PerformClick()
+        Form1.RemoveMissingNodesToolStripMenuItem.PerformClick()
         Check(MessageSaid("Remove missing nodes?") And MessageSaid("(12)"), "the confirmation box")
         Device.Heard("0xD3 0x04 new SID map 1,5,7,9" & vbLf)
         Check(DialogResultText().Contains("no missing nodes"), "ConfirmationNoMissingNodes")
         CloseDialog()
 
         Messages.Clear()
-        Form1.DDoDiagnosticsToolStripMenuItem3.PerformClick()
+        Form1.RemoveMissingNodesToolStripMenuItem.PerformClick()
         Check(MessageSaid("There are no missing nodes to be removed"), "NoMissingNodesToBeRemoved with Missing_Map = 0")
     End Sub
 
