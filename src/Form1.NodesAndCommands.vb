@@ -433,7 +433,7 @@ Partial Public Class Form1
 
             ' update_map must run before the copy below, because the frame takes its 8 bytes from
             ' Map.
-            Node_Commands.update_map(1)
+            Node_Commands.update_map(NODEUPDATE.CHECKNODES)
 
             For i = 0 To 7
 
@@ -458,7 +458,7 @@ Partial Public Class Form1
             Form5.TextBox1.Text = "TX>" + vbCrLf + out_tx + vbCrLf + Form5.TextBox1.Text
 
             Current_Message = 215
-            Current_SID = 153
+            Current_SID = &H99
 
             display_message_box()
 
@@ -507,7 +507,7 @@ Partial Public Class Form1
 
                 out_tx = "0x" + Hex(message_array_tx(0)) + " 0x0" + Hex(message_array_tx(1))
 
-                Node_Commands.update_map(2)
+                Node_Commands.update_map(NODEUPDATE.REMOVEMISSING)
 
                 For i = 0 To 7
 
@@ -531,7 +531,7 @@ Partial Public Class Form1
                 Form5.TextBox1.Text = "TX>" + vbCrLf + out_tx + vbCrLf + Form5.TextBox1.Text
 
                 Current_Message = 215
-                Current_SID = 170
+                Current_SID = &HAA
 
                 display_message_box()
 

@@ -30,12 +30,12 @@ Module Module1
     Public Current_Message As Byte = 0
     Public Current_SID As Byte = 0
     Public External_Hacking As Boolean = False
-    Public RemoteNetworkIndex As Integer = &H1
+    Public RemoteNetworkIndex As Integer = 1
     Public Network_Join_Flag As Boolean = False
     Public message_end As Boolean = False
     Public message_success As Boolean = False
 
-    Public node_timeout As Integer = &HB9
+    Public node_timeout As Integer = 185
     Public Update_Received_Messages As Object = True
 
     Public Faults_Init As Boolean = False
@@ -418,7 +418,7 @@ Module Module1
 
         Select Case reference
 
-            Case 0
+            Case Message_Respone.CONFIRM
                 ' For message 215 the confirmation itself ends the exchange and lists
                 ' Confirmation_Map. success is not looked at.
                 If Current_Message = 215 Then
@@ -506,7 +506,7 @@ Module Module1
                     End If
                 End If
 
-            Case 1
+            Case Message_Respone.STATUS
                 Dim lines() As String
 
                 lines = Form4.TextBox2.Lines
@@ -525,7 +525,7 @@ Module Module1
                     Form4.TextBox2.ForeColor = Color.Green
                     message_end = True
                 End If
-            Case 2
+            Case Message_Respone.ID
                 Dim lines() As String
 
                 lines = Form4.TextBox2.Lines
@@ -543,7 +543,7 @@ Module Module1
                     message_end = True
                 End If
 
-            Case 3
+            Case Message_Respone.FAULTS
                 Dim lines() As String
 
                 lines = Form4.TextBox2.Lines
@@ -561,7 +561,7 @@ Module Module1
                     message_end = True
                 End If
 
-            Case 7
+            Case Message_Respone.EEPROM
                 Dim lines() As String
 
                 lines = Form4.TextBox2.Lines
@@ -586,7 +586,7 @@ Module Module1
                 End If
                 message_end = True
 
-            Case 4
+            Case Message_Respone.BATTERY
                 Dim lines() As String
 
                 lines = Form4.TextBox2.Lines
@@ -606,7 +606,7 @@ Module Module1
 
                 End If
 
-            Case 5
+            Case Message_Respone.SIDMAP
                 Dim lines() As String
 
                 lines = Form4.TextBox2.Lines
@@ -652,7 +652,7 @@ Module Module1
 
                 Form4.TextBox2.Text += s
 
-            Case 6
+            Case Message_Respone.MISSING
                 Dim lines() As String
 
                 lines = Form4.TextBox2.Lines

@@ -101,7 +101,7 @@ Public Class ReceivePathTests
         Form1.Button1.PerformClick()
         Until(Function() Box(Form1.PictureBox1, 12) IsNot Nothing, "SID 12 in the Missing panel")
         Check(Box(Form1.PictureBox2, 5) IsNot Nothing, "live SID 5 still active")
-        node_timeout = &HB9
+        node_timeout = 185
     End Sub
 
     Public Sub Reset_monitor_reaches_the_stand_in_and_its_answer_shows_in_RX()
@@ -401,7 +401,7 @@ Public Class PanelTests
         node_timeout = 2
         Form1.Button1.PerformClick()
         Until(Function() Box(Form1.PictureBox1, 12) IsNot Nothing, "SID 12 in Missing")
-        node_timeout = &HB9
+        node_timeout = 185
         ' SID 12 took slot 4; in Missing it moves to the first grid place, and Active keeps 1,5,7,9.
         Run(Form1.PictureBox1, "OnDoubleClick", EventArgs.Empty)
         Run(Form1.PictureBox2, "OnDoubleClick", EventArgs.Empty)
