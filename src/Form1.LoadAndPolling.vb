@@ -4,8 +4,6 @@ Imports System.IO.Ports
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Property e As System.EventArgs
-
     Private Sub btnClose_Click(sender As Object, e As EventArgs)
         Me.Close()
     End Sub
@@ -209,7 +207,6 @@ Partial Public Class Form1
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         Dim Chirps As Integer
-        Static Counter As Integer = 0
 
         Call GetValue(Chirps)
         ' A negative reading means nothing was received, so the label keeps its previous text. The

@@ -79,7 +79,6 @@ Partial Public Class Form1
             Dim bmp As Bitmap
 
             Dim Max As Integer = 4
-            Dim orangePen As Pen = New Pen(Color.Orange, 3)
 
             'Setup the Dimensions
             Width = 214
@@ -102,8 +101,8 @@ Partial Public Class Form1
             For warping As Integer = 0 To warp_size - 1
                 x = warping
                 y = warping
-                width__ = CInt(Width - warping * 2 - 1)
-                height_ = CInt(Height - warping * 2 - 1)
+                width__ = Width - warping * 2 - 1
+                height_ = Height - warping * 2 - 1
                 ' This subtraction accumulates across passes. With warp_size 3 the diameter goes
                 ' 14, 12, 8. With warp_size 1 it stays 14.
                 corner_diameter -= warping * 2
@@ -227,8 +226,7 @@ Partial Public Class Form1
             ' This closes the Command menu after sending so it does not stay open over the form.
             CommandToolStripMenuItem.HideDropDown()
         Catch ex As Exception
-            message = ex.ToString
-            MsgBox(message)
+            MsgBox(ex.ToString)
         End Try
     End Sub
 
@@ -297,8 +295,7 @@ Partial Public Class Form1
 
             CommandToolStripMenuItem.HideDropDown()
         Catch ex As Exception
-            message = ex.ToString
-            MsgBox(message)
+            MsgBox(ex.ToString)
         End Try
     End Sub
 
@@ -404,10 +401,7 @@ Partial Public Class Form1
             ' not throw.
             CAL_TEST = True
         Catch ex As Exception
-            Dim message As String
-
-            message = ex.ToString
-            MsgBox(message)
+            MsgBox(ex.ToString)
 
         End Try
     End Sub
@@ -428,10 +422,7 @@ Partial Public Class Form1
 
             CAL_TEST = True
         Catch ex As Exception
-            Dim message As String
-
-            message = ex.ToString
-            MsgBox(message)
+            MsgBox(ex.ToString)
 
         End Try
     End Sub
@@ -452,10 +443,7 @@ Partial Public Class Form1
 
             CAL_TEST = True
         Catch ex As Exception
-            Dim message As String
-
-            message = ex.ToString
-            MsgBox(message)
+            MsgBox(ex.ToString)
 
         End Try
     End Sub
@@ -476,10 +464,7 @@ Partial Public Class Form1
 
             CAL_TEST = True
         Catch ex As Exception
-            Dim message As String
-
-            message = ex.ToString
-            MsgBox(message)
+            MsgBox(ex.ToString)
 
         End Try
     End Sub

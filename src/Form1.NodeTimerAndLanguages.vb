@@ -111,7 +111,6 @@ Partial Public Class Form1
     End Sub
     Private Sub ToolTip3_Popup(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PopupEventArgs) Handles ToolTip3.Popup
         Dim index As Integer
-        Dim stringBuilder1 As New System.Text.StringBuilder
         Dim ResxHndlr As New ResourceHandler
 
         ' The popup finds the slot through TabIndex, so every node box's TabIndex must equal its

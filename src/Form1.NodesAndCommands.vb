@@ -11,7 +11,7 @@ Partial Public Class Form1
     Public Sub ClickHandler(ByVal sender As Object, ByVal e As System.EventArgs)
         ' check_node sets each box's TabIndex to its slot, so the slot maps back to the SID
         ' through Node.
-        Dim BtnTabIndex As Integer = CInt(CType(sender, Button).TabIndex)
+        Dim BtnTabIndex As Integer = CType(sender, Button).TabIndex
 
         Node_Commands.index = Node(BtnTabIndex)            ' Pass index to another form
         Node_Commands.Tag = CStr(Node(BtnTabIndex))
@@ -379,9 +379,7 @@ Partial Public Class Form1
 
 
         Catch ex As Exception
-                Dim display_msg As String
-                display_msg = ex.ToString()
-                MsgBox(display_msg)
+            MsgBox(ex.ToString())
         End Try
 
     End Sub
@@ -406,9 +404,7 @@ Partial Public Class Form1
             display_message_box()
 
         Catch ex As Exception
-            Dim display_msg As String
-            display_msg = ex.ToString()
-            MsgBox(display_msg)
+            MsgBox(ex.ToString())
 
         End Try
 
@@ -463,9 +459,7 @@ Partial Public Class Form1
             display_message_box()
 
         Catch ex As Exception
-            Dim display_msg As String
-            display_msg = ex.ToString()
-            MsgBox(display_msg)
+            MsgBox(ex.ToString())
 
         End Try
 
@@ -539,8 +533,7 @@ Partial Public Class Form1
 
         Catch ex As Exception
 
-            display_msg = ex.ToString()
-            MsgBox(display_msg)
+            MsgBox(ex.ToString())
         End Try
 
     End Sub
@@ -551,7 +544,6 @@ Partial Public Class Form1
         Dim out_tx As String
         Dim i, j As Integer
         Dim message_array_tx() As Byte
-        Dim display_msg As String
 
         ' >N + SID
         ' User selects SID - i
@@ -616,8 +608,7 @@ Partial Public Class Form1
 
         Catch ex As Exception
 
-            display_msg = ex.ToString()
-            MsgBox(display_msg)
+            MsgBox(ex.ToString())
         End Try
 
     End Sub
@@ -642,7 +633,6 @@ Partial Public Class Form1
     Private Sub MissingNodesReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MissingNodesReportToolStripMenuItem.Click
 
         Dim out_tx As String
-        Dim display_msg As String
 
         ' >R at the monitor Id
         'Send message 
@@ -659,8 +649,7 @@ Partial Public Class Form1
 
         Catch ex As Exception
 
-            display_msg = ex.ToString()
-            MsgBox(display_msg)
+            MsgBox(ex.ToString())
         End Try
 
     End Sub
@@ -670,7 +659,6 @@ Partial Public Class Form1
 
         Dim out_tx As String
         Dim i As Integer
-        Dim display_msg As String
 
         ' >S + SID
         'Send message 
@@ -700,8 +688,7 @@ Partial Public Class Form1
 
         Catch ex As Exception
 
-            display_msg = ex.ToString()
-            MsgBox(display_msg)
+            MsgBox(ex.ToString())
         End Try
 
     End Sub
@@ -710,7 +697,6 @@ Partial Public Class Form1
 
         Dim out_tx As String
         Dim i As Integer
-        Dim display_msg As String
 
         ' >T + SID
         'Send message 
@@ -739,8 +725,7 @@ Partial Public Class Form1
 
         Catch ex As Exception
 
-            display_msg = ex.ToString()
-            MsgBox(display_msg)
+            MsgBox(ex.ToString())
         End Try
 
     End Sub

@@ -245,7 +245,7 @@ L0:
                 Serial_buffer_count = SerialPort1.Read(Serial_buffer, 0, SerialPort1.BytesToRead)
 
                 For i = 0 To Serial_buffer_count - 1
-                    strRx = strRx & Chr(CInt(Serial_buffer(i)))
+                    strRx = strRx & Chr(Serial_buffer(i))
                 Next
                 GoTo L0
             End If

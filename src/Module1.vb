@@ -187,7 +187,6 @@ Module Module1
     Public Sub display_message_box()
 
         Dim Message_Para As String = vbCr & vbLf
-        Dim i As Integer
         Dim rm As New ResourceHandler()
         message_end = False
         message_success = False
@@ -714,11 +713,6 @@ Module Module1
             Dim direc_name As String
             Dim f_log As String
 
-            Dim i As Integer = 0
-
-            fname = Application.ExecutablePath  'path+application acceptable
-            ' This overwrites the executable path, so the log location is always this fixed
-            ' folder.
             fname = "c:\W2MM"            'path+name acceptable
             direc_name = fname + "\\Debug"               'path+folder+Debug
             ' The name changes with the date, so a new file starts with the first entry of each

@@ -10,7 +10,7 @@ Public Class ResourceHandler
         Dim resources As New Resources.ResourceManager(GetType(GenericResource))
 
         'Getting the value from the resource file
-        Dim language As String = resources.GetString("" & value & "", culture)
+        Dim language As String = resources.GetString(value, culture)
 
         ' GetString returns Nothing when neither the UI culture nor its fallback cultures hold
         ' this key. The key itself is then shown, so keys should read as display text.
