@@ -24,7 +24,7 @@ Partial Public Class Form1
         Private LblInPctArray(6) As Label
 
         Sub New()
-            Dim Height As Integer
+            Dim bar_height As Integer
             Dim index As Integer
             Dim Max As Integer = 5
 
@@ -52,18 +52,18 @@ Partial Public Class Form1
             'Initialize Input Labels and positions
             For index = 0 To Max
 
-                ' Bar heights rise by 3 from 5 to 20. Placing each bar at 59 - Height keeps every
-                ' bottom edge at y 59.
-                Height = 5 + (index * 3)
+                ' Bar heights rise by 3 from 5 to 20. Placing each bar at 59 - bar_height keeps
+                ' every bottom edge at y 59.
+                bar_height = 5 + (index * 3)
                 LblInPctArray(index) = New Label
                 Me.Controls.Add(LblInPctArray(index))
-                LblInPctArray(index).Height = Height
+                LblInPctArray(index).Height = bar_height
                 LblInPctArray(index).Width = 7
                 LblInPctArray(index).BorderStyle = BorderStyle.Fixed3D
                 LblInPctArray(index).BackColor = Color.Empty
                 ' Bars sit 9 apart starting at x 4 (4, 13, ... 49). With width 7 this leaves a
                 ' 2-pixel gap between them.
-                LblInPctArray(index).Location = New Point(4 + (index * 9), 59 - Height)
+                LblInPctArray(index).Location = New Point(4 + (index * 9), 59 - bar_height)
             Next
 
         End Sub
@@ -92,26 +92,26 @@ Partial Public Class Form1
             ' is disposed.
             g.SmoothingMode = SmoothingMode.AntiAlias
             g.Clear(Color.FromArgb(220, 220, 220))
-            Dim height_ As Integer
+            Dim frame_height As Integer
             Dim corner_diameter As Integer = 14
             Dim x As Integer
             Dim y As Integer
-            Dim width__ As Integer
+            Dim frame_width As Integer
             Dim warp_size As Integer = 1
             For warping As Integer = 0 To warp_size - 1
                 x = warping
                 y = warping
-                width__ = Width - warping * 2 - 1
-                height_ = Height - warping * 2 - 1
+                frame_width = Width - warping * 2 - 1
+                frame_height = Height - warping * 2 - 1
                 ' This subtraction accumulates across passes. With warp_size 3 the diameter goes
                 ' 14, 12, 8. With warp_size 1 it stays 14.
                 corner_diameter -= warping * 2
                 ' The whole frame is drawn at Width - 1 by Height - 1 (213 by 124), so the right
                 ' and bottom strokes land inside the bitmap.
-                DrawRoundedRectangle(g, x, y, width__, height_, corner_diameter)
+                DrawRoundedRectangle(g, x, y, frame_width, frame_height, corner_diameter)
                 ' The second outline reuses the top edge but is 96 shorter (124 - 96 = 28). This
                 ' draws a band around the title label, which runs from y 4 to 24.
-                DrawRoundedRectangle(g, x, y, width__, height_ - 96, corner_diameter)
+                DrawRoundedRectangle(g, x, y, frame_width, frame_height - 96, corner_diameter)
             Next
 
             g.Dispose()

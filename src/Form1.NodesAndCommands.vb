@@ -16,9 +16,9 @@ Partial Public Class Form1
         Node_Commands.index = Node(BtnTabIndex)            ' Pass index to another form
         Node_Commands.Tag = CStr(Node(BtnTabIndex))
 
-        Dim ResourceManager As New ResourceHandler()
+        Dim rm As New ResourceHandler()
 
-        Node_Commands.Label1.Text = ResourceManager.GetTranslatedString("Node") + Space(1) + CStr(Node_Commands.index)
+        Node_Commands.Label1.Text = rm.GetTranslatedString("Node") + Space(1) + CStr(Node_Commands.index)
         Node_Commands.Select()
         Node_Commands.Show()
 
@@ -26,7 +26,7 @@ Partial Public Class Form1
 
     Public Sub update_tooltipbox()
         Dim rssi As Integer
-        Dim device_id_string As String
+        Dim info_text As String
 
         Dim array_index As Integer = current_tooltipbox_index
 
@@ -35,11 +35,11 @@ Partial Public Class Form1
         If array_index < 0 Or array_index >= PctArray.Length Then
             Exit Sub
         End If
-        Dim ResourceManager As New ResourceHandler()
+        Dim rm As New ResourceHandler()
 
         ' SID and Control Status
-        device_id_string = Space(2) + ResourceManager.GetTranslatedString("Node") + ":" + Space(1) + CStr(Node(array_index))
-        ToolTipBox.Controls(1).Text = device_id_string
+        info_text = Space(2) + rm.GetTranslatedString("Node") + ":" + Space(1) + CStr(Node(array_index))
+        ToolTipBox.Controls(1).Text = info_text
 
         ' SN and RSSI
 
@@ -49,41 +49,41 @@ Partial Public Class Form1
             ' dBm, a raw 204 gives 80 dBm, and a raw 120 gives 85 * 86 / 169 - 6 = 37.25, which
             ' CInt rounds to 37.
             rssi = CInt((R_S_S_I(array_index) - 35) * 86 / 169 - 106 + 100)
-            device_id_string = Space(2) + ResourceManager.GetTranslatedString("RSSI") + CStr(rssi) + " dBm"
-            ToolTipBox.Controls(2).Text = device_id_string
+            info_text = Space(2) + rm.GetTranslatedString("RSSI") + CStr(rssi) + " dBm"
+            ToolTipBox.Controls(2).Text = info_text
 
-            device_id_string = Space(2) + ResourceManager.GetTranslatedString("DeviceID")
+            info_text = Space(2) + rm.GetTranslatedString("DeviceID")
 
             ' Device_ID is indexed by the node's SID, not by the display slot. Three zero bytes
             ' mean no ID has been received yet, which is the state clear_nodes leaves.
             If Device_ID(Node(array_index), 0) = 0 And Device_ID(Node(array_index), 1) = 0 And Device_ID(Node(array_index), 2) = 0 Then
-                device_id_string = device_id_string + ResourceManager.GetTranslatedString("NA")
+                info_text = info_text + rm.GetTranslatedString("NA")
             Else
                 ' Bytes print from index 2 down to 0, each padded to two hex digits. Bytes {&H0A,
                 ' &H03, &H12} print as "12030A".
                 If Device_ID(Node(array_index), 2) < 16 Then
-                    device_id_string = device_id_string + "0" + Hex(Device_ID(Node(array_index), 2))
+                    info_text = info_text + "0" + Hex(Device_ID(Node(array_index), 2))
                 Else
-                    device_id_string = device_id_string + Hex(Device_ID(Node(array_index), 2))
+                    info_text = info_text + Hex(Device_ID(Node(array_index), 2))
                 End If
                 If Device_ID(Node(array_index), 1) < 16 Then
-                    device_id_string = device_id_string + "0" + Hex(Device_ID(Node(array_index), 1))
+                    info_text = info_text + "0" + Hex(Device_ID(Node(array_index), 1))
                 Else
-                    device_id_string = device_id_string + Hex(Device_ID(Node(array_index), 1))
+                    info_text = info_text + Hex(Device_ID(Node(array_index), 1))
                 End If
                 If Device_ID(Node(array_index), 0) < 16 Then
-                    device_id_string = device_id_string + "0" + Hex(Device_ID(Node(array_index), 0))
+                    info_text = info_text + "0" + Hex(Device_ID(Node(array_index), 0))
                 Else
-                    device_id_string = device_id_string + Hex(Device_ID(Node(array_index), 0))
+                    info_text = info_text + Hex(Device_ID(Node(array_index), 0))
                 End If
             End If
 
-            ToolTipBox.Controls(3).Text = device_id_string
+            ToolTipBox.Controls(3).Text = info_text
 
             ' Node_Timer holds seconds. Int is needed because "/" divides as floating point, so
             ' 125 shows as "2min 5sec".
-            device_id_string = Space(2) + ResourceManager.GetTranslatedString("LastContact") + CStr(Int(Node_Timer(array_index) / 60)) + "min " + CStr(Node_Timer(array_index) Mod 60) + "sec"
-            ToolTipBox.Controls(4).Text = device_id_string
+            info_text = Space(2) + rm.GetTranslatedString("LastContact") + CStr(Int(Node_Timer(array_index) / 60)) + "min " + CStr(Node_Timer(array_index) Mod 60) + "sec"
+            ToolTipBox.Controls(4).Text = info_text
 
         Else
             ToolTipBox.Controls(2).Text = ""
@@ -92,22 +92,22 @@ Partial Public Class Form1
             ' Covers a slot with no RSSI yet. The monitor's own slot gets a fixed label instead of
             ' "no contact".
             If Node(array_index) <> monitor_id Then
-                device_id_string = Space(2) + ResourceManager.GetTranslatedString("NoContactYet")
+                info_text = Space(2) + rm.GetTranslatedString("NoContactYet")
             Else
-                device_id_string = "  " + "Mesh Monitor"
+                info_text = "  " + "Mesh Monitor"
             End If
 
-            ToolTipBox.Controls(4).Text = device_id_string
+            ToolTipBox.Controls(4).Text = info_text
 
         End If
 
         ' Active or Missing Node
         If (Node_Timer(array_index) > node_timeout Or Node_Timer(array_index) = -1) And Node(array_index) <> monitor_id Then
             ToolTipBox.Controls(0).ForeColor = System.Drawing.Color.Red
-            ToolTipBox.Controls(0).Text = Space(1) + ResourceManager.GetTranslatedString("Missing")
+            ToolTipBox.Controls(0).Text = Space(1) + rm.GetTranslatedString("Missing")
         Else
             ToolTipBox.Controls(0).ForeColor = System.Drawing.Color.Green
-            ToolTipBox.Controls(0).Text = Space(1) + ResourceManager.GetTranslatedString("Active")
+            ToolTipBox.Controls(0).Text = Space(1) + rm.GetTranslatedString("Active")
         End If
 
         ' pop the tooltipbox to the left of mouse if mouse is beyond nodes  thresholds
@@ -307,8 +307,8 @@ Partial Public Class Form1
             Case 1219
                 v = "W2-SVP-630"
             Case Else
-                Dim ResourceManager As New ResourceHandler()
-                v = ResourceManager.GetTranslatedString("Unknown")
+                Dim rm As New ResourceHandler()
+                v = rm.GetTranslatedString("Unknown")
         End Select
 
     End Sub
@@ -345,8 +345,8 @@ Partial Public Class Form1
             Case 255
                 v = "W2-SVP-630"
             Case Else
-                Dim ResourceManager As New ResourceHandler()
-                v = ResourceManager.GetTranslatedString("Unknown")
+                Dim rm As New ResourceHandler()
+                v = rm.GetTranslatedString("Unknown")
         End Select
 
     End Sub
@@ -472,16 +472,16 @@ Partial Public Class Form1
         Dim out_tx As String
         Dim i As Integer
 
-        Dim ResourceManager As New ResourceHandler()
+        Dim rm As New ResourceHandler()
 
         Try
             ' With no bits set there is nothing to list. This check also guarantees the trailing
             ' comma replaced below exists.
             If Missing_Map = 0 Then
-                MsgBox(ResourceManager.GetTranslatedString("NoMissingNodesToBeRemoved"), , ResourceManager.GetTranslatedString("NetworkReOrganiseConfirmation"))
+                MsgBox(rm.GetTranslatedString("NoMissingNodesToBeRemoved"), , rm.GetTranslatedString("NetworkReOrganiseConfirmation"))
                 Exit Sub
             End If
-            display_msg = ResourceManager.GetTranslatedString("RemoveMissingNodes") + "?" + vbCrLf + "("
+            display_msg = rm.GetTranslatedString("RemoveMissingNodes") + "?" + vbCrLf + "("
             For i = 0 To 63
                 ' Bit i of Missing_Map stands for SID i. A value of &HA lists "(1,3)".
                 If (Missing_Map >> i And &H1) = 1 Then
@@ -491,7 +491,7 @@ Partial Public Class Form1
             ' Overwrites the final comma with the closing bracket.
             Mid(display_msg, display_msg.Length, 1) = ")"
 
-            If MsgBox(display_msg, vbYesNo, ResourceManager.GetTranslatedString("NetworkReOrganiseConfirmation")) = MsgBoxResult.Yes Then
+            If MsgBox(display_msg, vbYesNo, rm.GetTranslatedString("NetworkReOrganiseConfirmation")) = MsgBoxResult.Yes Then
 
                 ' 0xD3 0x04 Extended Learn in
                 'Send message 

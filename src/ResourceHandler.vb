@@ -1,6 +1,6 @@
 Public Class ResourceHandler
 
-    'Purpose: To retrieve the language strings based on the user's system language
+    'Purpose: To retrieve the translated strings based on the user's system translated
     Public Function GetTranslatedString(value As String) As String
 
         'Getting the current Culture info for the execution
@@ -10,15 +10,15 @@ Public Class ResourceHandler
         Dim resources As New Resources.ResourceManager(GetType(GenericResource))
 
         'Getting the value from the resource file
-        Dim language As String = resources.GetString(value, culture)
+        Dim translated As String = resources.GetString(value, culture)
 
         ' GetString returns Nothing when neither the UI culture nor its fallback cultures hold
         ' this key. The key itself is then shown, so keys should read as display text.
-        If language Is Nothing Then
-            language = value
+        If translated Is Nothing Then
+            translated = value
         End If
 
         'returning the translated word or by default the original word
-        Return language
+        Return translated
     End Function
 End Class
