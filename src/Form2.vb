@@ -4,16 +4,7 @@ Imports System.IO.Ports
 Public Class Form2
 
     Private Shared _continue As Boolean
-    Private _SerialPort1 As SerialPort
-
     Public Property SerialPort1 As SerialPort
-        Get
-            Return _SerialPort1
-        End Get
-        Set(value As SerialPort)
-            _SerialPort1 = value
-        End Set
-    End Property
 
 
     Private Sub Form2_Activated(sender As Object, e As EventArgs) Handles MyBase.Activated
@@ -48,14 +39,14 @@ Public Class Form2
     Private Sub set_port()
 
 
-        ' Any failure below jumps to L0, which stops polling and shows the error. A missing port
-        ' name, a non-numeric baud rate or a busy port all end there.
-        On Error GoTo L0
+        ' Any failure below jumps to PortError, which stops polling and shows the error. A missing
+        ' port name, a non-numeric baud rate or a busy port all end there.
+        On Error GoTo PortError
 
         ' PortName cannot be changed while the port is open, so it is closed first. Closing an
         ' already closed port does nothing.
         SerialPort1.Close()
-        ' This is Nothing when no ports were found, and that fails into L0.
+        ' This is Nothing when no ports were found, and that fails into PortError.
         SerialPort1.PortName = ComboBox1.SelectedItem
         SerialPort1.BaudRate = ComboBox2.SelectedItem
 
@@ -122,7 +113,7 @@ Public Class Form2
             Form1.Timer1.Enabled = False
             Exit Sub
         End If
-L0:
+PortError:
 
         Form1.Timer1.Enabled = False
 
@@ -237,7 +228,7 @@ L0:
         Try
             ' With nothing waiting nothing is read: Mono's Read and ReadExisting wait ReadTimeout
             ' for a byte even when none is asked for, where .NET returns at once.
-            If SerialPort1.BytesToRead = 0 Then GoTo L0
+            If SerialPort1.BytesToRead = 0 Then GoTo Done
 
             If CAL_TEST Then
                 ' Serial_buffer must hold at least BytesToRead bytes. The GoTo skips ReadExisting
@@ -247,7 +238,7 @@ L0:
                 For i = 0 To Serial_buffer_count - 1
                     strRx = strRx & Chr(Serial_buffer(i))
                 Next
-                GoTo L0
+                GoTo Done
             End If
 
             ' Returns only what is already buffered, possibly an empty string, without waiting.
@@ -272,7 +263,7 @@ L0:
             Comms_Flag = True
         End Try
 
-L0:
+Done:
 
         Get_Serial = strRx
 

@@ -45,7 +45,7 @@ Module Module1
     ''' Generator polynomial for the CRC. The x^16 term is implied, since only 16 bits are kept.
     ''' </summary>
     Dim POLY As UInt16 = &H8005
-    Dim POLYBITS As UInt16 = 16S
+    Dim POLYBITS As UInt16 = 16
     Public TESTING As Boolean = False
     Public CAL_TEST As Boolean = False
 
