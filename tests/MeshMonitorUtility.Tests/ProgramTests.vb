@@ -138,21 +138,21 @@ Public Class CommandTests
 
     Public Sub Each_plain_command_reaches_the_stand_in_and_is_logged_with_its_title()
         Form1.ToolStripComboBox1.Text = "5"
-        Dim jobs = {(Form1.MeshMonitorInformationToolStripMenuItem, ">M monitor information", "Mesh Monitor Information"),
-                    (Form1.MissingNodesReportToolStripMenuItem, ">R missing nodes report", "Missing Nodes Report"),
-                    (Form1.SaveNetworkInformationToolStripMenuItem, ">v save network", "Save Network Information"),
-                    (Form1.RequestLocalSIDMapToolStripMenuItem, "0xD3 0x03 local SID map", "Request Local SID Map"),
-                    (Form1.TestNodeZWaveToolStripMenuItem, "Z-Wave 0x70 test node from 112233", "Z-Wave Test Node"),
-                    (Form1.AlarmZWaveToolStripMenuItem, "Z-Wave 0x50 alarm from", "Z-Wave Alarm"),
-                    (Form1.AlarmStopZWaveToolStripMenuItem, "Z-Wave 0x51 alarm stop", "Z-Wave Alarm Stop"),
-                    (Form1.GetRMIDToolStripMenuItem, "0xE6 RM ID request", "Get RM ID"),
-                    (Form1.E8ToolStripMenuItem, "0xE8 0x5 branch request", "TX>E8 5"),
-                    (Form1.E2ToolStripMenuItem, "0xE2 node count request", "TX>E2"),
-                    (Form1.D1ToolStripMenuItem, "0xD1 mesh ID request", "TX>D1")}
-        For Each job In jobs
-            job.Item1.PerformClick()
-            Device.Heard(job.Item2)
-            Check(Form5.TextBox1.Text.Contains(job.Item3), "the sent log to show " & job.Item3)
+        Dim commands = {(Form1.MeshMonitorInformationToolStripMenuItem, ">M monitor information", "Mesh Monitor Information"),
+                        (Form1.MissingNodesReportToolStripMenuItem, ">R missing nodes report", "Missing Nodes Report"),
+                        (Form1.SaveNetworkInformationToolStripMenuItem, ">v save network", "Save Network Information"),
+                        (Form1.RequestLocalSIDMapToolStripMenuItem, "0xD3 0x03 local SID map", "Request Local SID Map"),
+                        (Form1.TestNodeZWaveToolStripMenuItem, "Z-Wave 0x70 test node from 112233", "Z-Wave Test Node"),
+                        (Form1.AlarmZWaveToolStripMenuItem, "Z-Wave 0x50 alarm from", "Z-Wave Alarm"),
+                        (Form1.AlarmStopZWaveToolStripMenuItem, "Z-Wave 0x51 alarm stop", "Z-Wave Alarm Stop"),
+                        (Form1.GetRMIDToolStripMenuItem, "0xE6 RM ID request", "Get RM ID"),
+                        (Form1.E8ToolStripMenuItem, "0xE8 0x5 branch request", "TX>E8 5"),
+                        (Form1.E2ToolStripMenuItem, "0xE2 node count request", "TX>E2"),
+                        (Form1.D1ToolStripMenuItem, "0xD1 mesh ID request", "TX>D1")}
+        For Each entry In commands
+            entry.Item1.PerformClick()
+            Device.Heard(entry.Item2)
+            Check(Form5.TextBox1.Text.Contains(entry.Item3), "the sent log to show " & entry.Item3)
         Next
         Form1.E6ToolStripMenuItem.PerformClick()
         Until(Function() Device.Log().Split({"0xE6 RM ID request"}, StringSplitOptions.None).Length = 3, "the second 0xE6")
