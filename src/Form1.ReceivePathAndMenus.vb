@@ -245,8 +245,8 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub HelpToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles HelpToolStripMenuItem1.Click
-        MsgBox(My.Application.Info.Title & vbCrLf & My.Application.Info.Version.ToString(), MsgBoxStyle.Information, HelpToolStripMenuItem1.Text)
+    Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
+        MsgBox(My.Application.Info.Title & vbCrLf & My.Application.Info.Version.ToString(), MsgBoxStyle.Information, AboutToolStripMenuItem.Text)
     End Sub
 
     ' The banner shows or hides CheckBox1.

@@ -367,7 +367,7 @@ Public Class LanguageAndHelpTests
 
     Public Sub Help_second_item_shows_the_about_box_and_the_banner_shows_CheckBox1()
         Messages.Clear()
-        Form1.HelpToolStripMenuItem1.PerformClick()
+        Form1.AboutToolStripMenuItem.PerformClick()
         Until(Function() MessageSaid("About Mesh Monitor Utility"), "the about box")
         Run(Form1.PictureBox3, "OnClick", EventArgs.Empty)
         Check(Form1.CheckBox1.Visible, "the banner click shows CheckBox1")
