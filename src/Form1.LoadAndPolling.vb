@@ -252,7 +252,11 @@ Partial Public Class Form1
             ' When Update_Received_Messages is off, the received bytes are dropped without being
             ' shown.
             If Update_Received_Messages Then
-                Form5.TextBox3.Text = "RX2 " & StringReceived & Form5.TextBox3.Text
+                ' Inserted at the start rather than setting Text anew, so that Mono lays out only
+                ' what is added; Invalidate repaints the lines below, which Mono leaves unpainted.
+                Form5.TextBox3.Select(0, 0)
+                Form5.TextBox3.SelectedText = "RX2 " & StringReceived
+                Form5.TextBox3.Invalidate()
                 StringReceived = ""
             End If
         End If

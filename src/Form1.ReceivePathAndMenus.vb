@@ -189,7 +189,9 @@ Partial Public Class Form1
 
         NetworkBox(n).Text = rm.GetTranslatedString("Network") & " " & n
         NetworkTextBox(n).Text = rm.GetTranslatedString("NetworkID") & tag & "   " & rm.GetTranslatedString("NetworkNodes") & count & vbCrLf & rm.GetTranslatedString("SIDMAP") & "(" & sids.TrimEnd(","c) & ")"
-        Form5.TextBox3.Text = SniffedMessageBarrier & vbCrLf & NetworkTextBox(n).Text & vbCrLf & SniffedMessageBarrier & vbCrLf & Form5.TextBox3.Text
+        Form5.TextBox3.Select(0, 0)
+        Form5.TextBox3.SelectedText = SniffedMessageBarrier & vbCrLf & NetworkTextBox(n).Text & vbCrLf & SniffedMessageBarrier & vbCrLf
+        Form5.TextBox3.Invalidate()
     End Sub
 
     ' Ends a network detection whose time has run out.
