@@ -1,6 +1,6 @@
 Public Class ResourceHandler
 
-    'Purpose: To retrieve the translated strings based on the user's system translated
+    'Purpose: To retrieve the language strings based on the user's system language
     Public Function GetTranslatedString(value As String) As String
 
         'Getting the current Culture info for the execution
